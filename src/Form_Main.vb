@@ -399,16 +399,16 @@ Public Class Form_Main
 
         Dim IP_Delegate As New D_IncProgBar(AddressOf Me.IncProgBar)
 
-        ' Only one trailing backslash is removed, so the last Split element is the folder name and
+        ' Only one trailing separator is removed, so the last Split element is the folder name and
         ' the "Dir\" prefix matches. For example, "C:\Music\" gives "Music.m3u".
-        If Dir.LastIndexOf("\") = (Dir.Length - 1) Then Dir = Dir.Substring(0, Dir.Length - 1)
+        If Dir.LastIndexOf(IO.Path.DirectorySeparatorChar) = (Dir.Length - 1) Then Dir = Dir.Substring(0, Dir.Length - 1)
         ' An empty file list writes no playlist, so folders without matching files get none.
         If My.Computer.FileSystem.DirectoryExists(Dir) And Files.Count > 0 Then
             Dim FileName As String = ""
             ' CType here accepts the "True"/"False" text that SaveOptions writes, as well as
             ' Boolean values.
             If CType(Options("file_name_folder"), Boolean) Then
-                Dim pth() As String = Dir.Split("\")
+                Dim pth() As String = Dir.Split(IO.Path.DirectorySeparatorChar)
                 FileName = pth(UBound(pth))
             Else : FileName = CType(Options("file_name"), String)
             End If
@@ -423,7 +423,7 @@ Public Class Form_Main
                 If CType(Options("relative"), Boolean) Then
                     ' For example, with Dir "C:\Music" and File "C:\Music\Rock\a.mp3", the line
                     ' written is "Rock\a.mp3".
-                    FilePath = Replace(File, Dir & "\", "")
+                    FilePath = Replace(File, Dir & IO.Path.DirectorySeparatorChar, "")
                 Else : FilePath = File
                 End If
                 If CType(Options("log"), Boolean) Then WriteLog(String.Format("Writing inside file ({0}): {1}", Dir & "\" & FileName, FilePath))
@@ -521,6 +521,7 @@ Public Class Form_Main
                 If Cancelled = False Then MessageBox.Show(ex.Message, Application.ProductName)
                 If CBool(Options("log")) Then Me.WriteLog("! " + ex.Message + vbNewLine + "Date: " + Now.ToString("yyyy-MM-dd HH:mm:ss") + vbNewLine + "----- EoF -----")
                 Me.Invoke(SH_G1_Delegate, True)
+                If Me.IsDisposed Then Exit Sub              ' A command-line run has closed the form
                 Me.Invoke(SH_G2_Delegate, False)
             End Try
 
@@ -528,6 +529,7 @@ Public Class Form_Main
             mstart = Nothing
             If CBool(Options("log")) Then Me.WriteLog("Date: " + Now.ToString("yyyy-MM-dd HH:mm:ss") + vbNewLine + "----- EoF -----")
             Me.Invoke(SH_G1_Delegate, True)
+            If Me.IsDisposed Then Exit Sub                  ' A command-line run has closed the form
             Me.Invoke(SH_G2_Delegate, False)
 
             ' Guards the files-per-second division below against zero.

@@ -23,7 +23,7 @@ Public Class Form_Options
                         ' The key is the file name without folder and ".lng", and the shown name
                         ' is the file's first line without semicolons. For example, "de.lng"
                         ' starting with ";Deutsch" gives key "de" and name "Deutsch".
-                        Arr_CoB_Lang(Replace(Strings.Right(LF_CurrentFileName, LF_CurrentFileName.Length - LF_CurrentFileName.LastIndexOf("\") - 1), ".lng", "")) = Replace(myStream.ReadLine, ";", "")
+                        Arr_CoB_Lang(Replace(Strings.Right(LF_CurrentFileName, LF_CurrentFileName.Length - LF_CurrentFileName.LastIndexOf(IO.Path.DirectorySeparatorChar) - 1), ".lng", "")) = Replace(myStream.ReadLine, ";", "")
                         myStream.Dispose()
                         myStream.Close()
                     Next
