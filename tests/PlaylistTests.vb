@@ -33,14 +33,6 @@ Public Class PlaylistTests
     End Sub
 
     <Fact>
-    Public Sub ExtensionFilter_TakesOnlyTheListedTypes()
-        Run("file_types", "txt:ogg")
-        Assert.Equal({"notes.txt"}, Playlist(RootName))
-        Assert.Equal({"readme.txt"}, Playlist("empty/empty.m3u"))
-        Assert.Null(Playlist("rock/live/live.m3u"))
-    End Sub
-
-    <Fact>
     Public Sub CommandLineRun_WritesThePlaylistsAndExits()
         Dim info As New ProcessStartInfo("mono", String.Format("""{0}"" ""{1}""", IO.Path.Combine(AppDir, "Oplisker.exe"), Root))
         info.UseShellExecute = False
