@@ -6,7 +6,7 @@ Public MustInherit Class AppTest
     Protected Shared ReadOnly AppDir As String = AppDomain.CurrentDomain.BaseDirectory
     Protected Shared ReadOnly IniFile As String = IO.Path.Combine(AppDir, Form_Main.OPTS_FILE)
     Protected Shared ReadOnly LogFile As String = IO.Path.Combine(AppDir, Form_Main.LOG_FILE)
-    ''' <summary>A folder holding a.mp3 and notes.txt, rock\b.ogg, rock\live\c.flac and empty\readme.txt.</summary>
+    ''' <summary>A folder holding a.mp3 and notes.txt, rock/b.ogg, rock/live/c.flac and empty/readme.txt.</summary>
     Protected ReadOnly Root As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
 
     Protected Sub New()
