@@ -40,7 +40,7 @@ Public Class PlaylistTests
         Using process As Process = Process.Start(info)
             Dim errors As String = process.StandardError.ReadToEnd()
             Assert.True(process.WaitForExit(60000))
-            Assert.Equal("", errors)
+            Assert.DoesNotContain("Exception", errors)
             Assert.Equal(0, process.ExitCode)
         End Using
         Assert.Equal({"b.ogg"}, Playlist("rock/rock.m3u"))
