@@ -417,23 +417,27 @@ Public Class Form_Main
             If CType(Options("log"), Boolean) Then WriteLog("Writing file: " & FileName)
             Dim sw As System.IO.StreamWriter = _
                     My.Computer.FileSystem.OpenTextFileWriter(Dir & "\" & FileName, False, System.Text.Encoding.Default)
-            Dim FilePath As String = ""
-            Dim File As String
-            For Each File In Files
-                If CType(Options("relative"), Boolean) Then
-                    ' For example, with Dir "C:\Music" and File "C:\Music\Rock\a.mp3", the line
-                    ' written is "Rock\a.mp3".
-                    FilePath = Replace(File, Dir & IO.Path.DirectorySeparatorChar, "")
-                Else : FilePath = File
-                End If
-                If CType(Options("log"), Boolean) Then WriteLog(String.Format("Writing inside file ({0}): {1}", Dir & "\" & FileName, FilePath))
-                sw.WriteLine(FilePath)
-                ' CreateFile runs on the worker thread, so each progress step goes through Invoke.
-                MyClass.Invoke(IP_Delegate)
-            Next
-            sw.Flush()
-            sw.Dispose()
-            sw.Close()
+            ' A cancel aborts this thread, often inside the loop, so the playlist is closed in Finally.
+            Try
+                Dim FilePath As String = ""
+                Dim File As String
+                For Each File In Files
+                    If CType(Options("relative"), Boolean) Then
+                        ' For example, with Dir "C:\Music" and File "C:\Music\Rock\a.mp3", the line
+                        ' written is "Rock\a.mp3".
+                        FilePath = Replace(File, Dir & IO.Path.DirectorySeparatorChar, "")
+                    Else : FilePath = File
+                    End If
+                    If CType(Options("log"), Boolean) Then WriteLog(String.Format("Writing inside file ({0}): {1}", Dir & "\" & FileName, FilePath))
+                    sw.WriteLine(FilePath)
+                    ' CreateFile runs on the worker thread, so each progress step goes through Invoke.
+                    MyClass.Invoke(IP_Delegate)
+                Next
+            Finally
+                sw.Flush()
+                sw.Dispose()
+                sw.Close()
+            End Try
             CreateFile = True
         End If
     End Function
@@ -455,7 +459,9 @@ Public Class Form_Main
 
     ''' <summary>Execute!</summary>
     Public Sub DoIt()
-        If Tb_Path.Text.Length > 0 Then
+        ' DoIt runs on the worker thread, so the path box is read once, through Invoke.
+        Dim Folder As String = CStr(Me.Invoke(New Func(Of String)(Function() Tb_Path.Text)))
+        If Folder.Length > 0 Then
             Dim SH_G1_Delegate As New D_SH_Group1(AddressOf Me.SH_Group1)   ' Delegate to Show or Hide Group 1
             Dim SH_G2_Delegate As New D_SH_Group2(AddressOf Me.SH_Group2)   ' Delegate to Show or Hide Group 2
             Dim AdjPB_Delegate As New D_AdjProgBar(AddressOf Me.AdjProgBar) ' Delegate to Adjust ProgressBar values
@@ -496,19 +502,19 @@ Public Class Form_Main
                 ' per file written, and each file is seen exactly once: the same search in
                 ' one-file mode, or the root's top level plus each subfolder's top level
                 ' otherwise. So the bar ends full unless files change between the two walks.
-                MaxNFiles = (My.Computer.FileSystem.GetFiles(Tb_Path.Text, SO, extensions).Count)
+                MaxNFiles = (My.Computer.FileSystem.GetFiles(Folder, SO, extensions).Count)
                 Me.Invoke(AdjPB_Delegate, MaxNFiles)                        ' Adjust progress bar exact value
                 Me.Invoke(RI_Delegate, MyClass.GetLang()("info_genfile"), 1)
 
                 ' Phase 2 of 2: Creating files
                 If CBool(Options("1file")) Then
-                    CreateFile(Tb_Path.Text, My.Computer.FileSystem.GetFiles(Tb_Path.Text, SO, extensions))
+                    CreateFile(Folder, My.Computer.FileSystem.GetFiles(Folder, SO, extensions))
                 Else
                     ' The root folder always gets its own playlist, even when not recursive.
-                    CreateFile(Tb_Path.Text, My.Computer.FileSystem.GetFiles(Tb_Path.Text, FileIO.SearchOption.SearchTopLevelOnly, extensions))
+                    CreateFile(Folder, My.Computer.FileSystem.GetFiles(Folder, FileIO.SearchOption.SearchTopLevelOnly, extensions))
                     If CBool(Options("recursive")) Then
                         ' This only runs when recursive, so SO lists every nested folder.
-                        Dim dirs As ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetDirectories(Tb_Path.Text, SO)
+                        Dim dirs As ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetDirectories(Folder, SO)
                         For Each direc As String In dirs
                             CreateFile(direc, My.Computer.FileSystem.GetFiles(direc, FileIO.SearchOption.SearchTopLevelOnly, extensions))
                         Next
@@ -523,6 +529,7 @@ Public Class Form_Main
                 Me.Invoke(SH_G1_Delegate, True)
                 If Me.IsDisposed Then Exit Sub              ' A command-line run has closed the form
                 Me.Invoke(SH_G2_Delegate, False)
+                Exit Sub                                    ' The summary below is for a run without errors
             End Try
 
             Dim mlapsed As TimeSpan = (Now - mstart)
@@ -535,7 +542,7 @@ Public Class Form_Main
             ' Guards the files-per-second division below against zero.
             If mlapsed.TotalMilliseconds > 0 Then
                 ' For example, an elapsed time of "00:00:03.1234567" is shown as "00:00:03.123".
-                Dim msg As String = String.Format(MyClass.GetLang()("info_process"), MaxNFiles, mlapsed.ToString.Substring(0, 12))
+                Dim msg As String = String.Format(MyClass.GetLang()("info_process"), MaxNFiles, mlapsed.ToString("hh\:mm\:ss\.fff"))
                 ' For example, 250 files in 2000 ms gives 250 * 1000 / 2000 = 125 files per
                 ' second.
                 msg &= vbLf & String.Format(MyClass.GetLang()("info_speed"), Math.Round((MaxNFiles * 1000) / mlapsed.TotalMilliseconds))
