@@ -12,9 +12,9 @@ Public Class Form_Options
         ' The combo stays disabled unless the lang folder holds at least one .lng file.
         Me.CoB_Lang.Enabled = False
         Try
-            Dim Lang_path As String = My.Application.Info.DirectoryPath & "\lang\"
+            Dim Lang_path As String = My.Application.Info.DirectoryPath & "\" & Form_Main.LANG_DIR
             If My.Computer.FileSystem.DirectoryExists(Lang_path) Then
-                Dim FFilenames As ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(Lang_path, FileIO.SearchOption.SearchTopLevelOnly, String.Format("*{0}", ".lng"))
+                Dim FFilenames As ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(Lang_path, FileIO.SearchOption.SearchTopLevelOnly, String.Format("*{0}", Form_Main.LANG_EXT))
                 If FFilenames.Count > 0 Then
                     Arr_CoB_Lang.Clear()
                     Dim LF_CurrentFileName As String
@@ -24,7 +24,7 @@ Public Class Form_Options
                         ' is the file's first line without semicolons. For example, "de.lng"
                         ' starting with ";Deutsch" gives key "de" and name "Deutsch". Replace gives Nothing
                         ' for an empty file or first line, which the combo refuses, so "" is added.
-                        Arr_CoB_Lang(Replace(Strings.Right(LF_CurrentFileName, LF_CurrentFileName.Length - LF_CurrentFileName.LastIndexOf(IO.Path.DirectorySeparatorChar) - 1), ".lng", "")) = Replace(myStream.ReadLine, ";", "") & ""
+                        Arr_CoB_Lang(Replace(Strings.Right(LF_CurrentFileName, LF_CurrentFileName.Length - LF_CurrentFileName.LastIndexOf(IO.Path.DirectorySeparatorChar) - 1), Form_Main.LANG_EXT, "")) = Replace(myStream.ReadLine, ";", "") & ""
                         myStream.Dispose()
                         myStream.Close()
                     Next
