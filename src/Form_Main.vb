@@ -206,9 +206,9 @@ Public Class Form_Main
                 ' This header starts with ";", so GetConfig skips it on load. Comments in the file
                 ' are never kept, and keys are written in SortedList order.
                 sw.WriteLine(";Generated configuration file for {0} v{1}", Application.ProductName, Application.ProductVersion)
-                Dim option1 As Object
-                For Each option1 In Options.Keys
-                    sw.WriteLine("{0}={1}", option1, Options(option1))
+                Dim key As Object
+                For Each key In Options.Keys
+                    sw.WriteLine("{0}={1}", key, Options(key))
                 Next
                 ' GetConfig reads to the end of the stream and does not stop at this marker.
                 sw.WriteLine(";EoF")
@@ -476,9 +476,9 @@ Public Class Form_Main
                 ' last run.
                 DeleteLog()
                 Dim ops As String = ""
-                Dim option2 As Object
-                For Each option2 In Options.Keys
-                    ops &= option2 & "(" & Options(option2) & ") "
+                Dim key As Object
+                For Each key In Options.Keys
+                    ops &= key & "(" & Options(key) & ") "
                 Next
                 Me.WriteLog("----- BoF -----" + vbNewLine + "Date: " + Now.ToString("yyyy-MM-dd HH:mm:ss") + vbNewLine + "Options: " + ops)
             End If
@@ -610,19 +610,19 @@ Public Class Form_Main
     Private Sub RecursiveToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RecursiveToolStripMenuItem.Click
         ' CheckOnClick has already toggled Checked, so this stores the new state and saves it at
         ' once.
-        Options("recursive") = CType(RecursiveToolStripMenuItem.Checked, Boolean)
+        Options("recursive") = RecursiveToolStripMenuItem.Checked
         MyClass.SaveOptions()
     End Sub
 
     ''' <summary>MenuStrip/Tools/File4All have been checked</summary>
     Private Sub File4AllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles File4AllToolStripMenuItem.Click
-        Options("1file") = CType(File4AllToolStripMenuItem.Checked, Boolean)
+        Options("1file") = File4AllToolStripMenuItem.Checked
         MyClass.SaveOptions()
     End Sub
 
     ''' <summary>MenuStrip/Tools/Log have been checked</summary>
     Private Sub LogToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LogToolStripMenuItem.Click
-        Options("log") = CType(LogToolStripMenuItem.Checked, Boolean)
+        Options("log") = LogToolStripMenuItem.Checked
         MyClass.SaveOptions()
     End Sub
 
