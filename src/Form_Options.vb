@@ -22,8 +22,8 @@ Public Class Form_Options
                         Dim myStream As IO.StreamReader = My.Computer.FileSystem.OpenTextFileReader(LF_CurrentFileName)
                         ' The key is the file name without folder and ".lng", and the shown name
                         ' is the file's first line without semicolons. For example, "de.lng"
-                        ' starting with ";Deutsch" gives key "de" and name "Deutsch". Replace gives Nothing
-                        ' for an empty file or first line, which the combo refuses, so "" is added.
+                        ' starting with ";Deutsch" gives key "de" and name "Deutsch". An empty file
+                        ' or first line gives Nothing, which the combo refuses, so "" is added.
                         Arr_CoB_Lang(Replace(Strings.Right(LF_CurrentFileName, LF_CurrentFileName.Length - LF_CurrentFileName.LastIndexOf(IO.Path.DirectorySeparatorChar) - 1), Form_Main.LANG_EXT, "")) = Replace(myStream.ReadLine, ";", "") & ""
                         myStream.Dispose()
                         myStream.Close()
